@@ -414,8 +414,8 @@ Partial Friend Class mainview
         'get path of the application set in the open file dialog
         tstr = Assembly.GetExecutingAssembly().Location
         ' LastIndexOf is 0-based and Mid is 1-based with a length, so this gives the folder
-        ' without a trailing backslash. "C:\app\ve.exe" has index 6 and yields "C:\app".
-        tstr = Mid(tstr, 1, tstr.LastIndexOf("\"))
+        ' without a trailing separator. "C:\app\ve.exe" has index 6 and yields "C:\app".
+        tstr = Mid(tstr, 1, tstr.LastIndexOf(IO.Path.DirectorySeparatorChar))
         OpenFileDialog1.InitialDirectory = tstr
         SaveFileDialog1.InitialDirectory = tstr
         redraw(Nothing)
