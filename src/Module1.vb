@@ -48,10 +48,10 @@ Module Module1
     End Function
     Function fileFromPath(ByVal path As String) As String
 
-        ' The test is greater than 0, not -1, so a path whose only backslash is its first
+        ' The test is greater than 0, not -1, so a path whose only separator is its first
         ' character comes back whole.
-        If path.LastIndexOf("\") > 0 Then
-            fileFromPath = path.Substring(path.LastIndexOf("\") + 1)
+        If path.LastIndexOf(IO.Path.DirectorySeparatorChar) > 0 Then
+            fileFromPath = path.Substring(path.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
         Else
             fileFromPath = path
         End If

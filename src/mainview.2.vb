@@ -132,13 +132,13 @@ Partial Friend Class mainview
         OpenFileDialog1.Filter = "Graphic Files|*.jpg;*.png;*.bmp|Jpeg|*.jpg|PNG|*.png|BMP|*.bmp|All|*.*"
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
             filename = OpenFileDialog1.FileName
-            ' A path with no backslash is used as it is.
-            If filename.LastIndexOf("\") > 0 Then
-                filename = filename.Substring(filename.LastIndexOf("\") + 1)
+            ' A path with no separator is used as it is.
+            If filename.LastIndexOf(IO.Path.DirectorySeparatorChar) > 0 Then
+                filename = filename.Substring(filename.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
             End If
             Try
                 If filename <> "" Then
-                    _imgBuffer = Bitmap.FromFile(filename)
+                    _imgBuffer = Bitmap.FromFile(OpenFileDialog1.FileName)
                     ' Only the bare file name is kept, because loadfile resolves baseloadimage
                     ' against the view file's own folder.
                     imgfile = filename
@@ -1138,7 +1138,7 @@ Partial Friend Class mainview
                     tstr = fname
                     ' The base image is resolved against the view file's folder. "C:\v\a.veu" with
                     ' "bg.png" gives "C:\v\bg.png".
-                    tstr = Mid(tstr, 1, tstr.LastIndexOf("\")) + "\" + imgfile
+                    tstr = Mid(tstr, 1, tstr.LastIndexOf(IO.Path.DirectorySeparatorChar)) + IO.Path.DirectorySeparatorChar + imgfile
                     If Dir(tstr) = "" Then
                         MessageBox.Show("Cannot load base image or no base image associated with view", "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Else
@@ -1257,10 +1257,10 @@ Partial Friend Class mainview
         Else
             ' The old format resolves the image against the application folder (VB6.GetPath), not
             ' the folder of the view file.
-            If Dir(Microsoft.VisualBasic.Compatibility.VB6.GetPath + "\" + imgfile) = "" Then
+            If Dir(Microsoft.VisualBasic.Compatibility.VB6.GetPath + IO.Path.DirectorySeparatorChar + imgfile) = "" Then
                 MsgBox("Cannot load base image or no base image associated with view", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "Warning")
             Else
-                _imgBuffer = Bitmap.FromFile(Microsoft.VisualBasic.Compatibility.VB6.GetPath + "\" + imgfile)
+                _imgBuffer = Bitmap.FromFile(Microsoft.VisualBasic.Compatibility.VB6.GetPath + IO.Path.DirectorySeparatorChar + imgfile)
             End If
         End If
         'Onload Script
