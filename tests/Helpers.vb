@@ -76,17 +76,24 @@ Friend Module Helpers
 
     ''' <summary>
     ''' Runs act while a timer, ticking inside its modal loops, hands each dialog that opens to the
-    ''' next step in turn. Returns the dialogs in the order they were answered.
+    ''' next step in turn. Returns the dialogs in the order they were answered; a step that fails
+    ''' closes its dialog, and its exception is thrown again here.
     ''' </summary>
     Function Respond(ByVal act As Action, ParamArray steps() As Action(Of Form)) As List(Of Form)
         Dim answered As New List(Of Form)
+        Dim failure As Exception = Nothing
         Dim tm As New Timer
         tm.Interval = 50
         AddHandler tm.Tick, Sub()
                                 For Each f As Form In Application.OpenForms
                                     If answered.Count < steps.Length AndAlso Not TypeOf f Is mainview AndAlso f.Visible AndAlso Not answered.Contains(f) Then
                                         answered.Add(f)
-                                        steps(answered.Count - 1)(f)
+                                        Try
+                                            steps(answered.Count - 1)(f)
+                                        Catch ex As Exception
+                                            failure = ex
+                                            f.Close()
+                                        End Try
                                         Exit For
                                     End If
                                 Next
@@ -97,6 +104,7 @@ Friend Module Helpers
         Finally
             tm.Dispose()
         End Try
+        If failure IsNot Nothing Then Throw failure
         Return answered
     End Function
 
