@@ -76,7 +76,8 @@ Friend Module Helpers
 
     ''' <summary>
     ''' Runs act while a timer, ticking inside its modal loops, hands each dialog that opens to the
-    ''' next step in turn. Returns the dialogs in the order they were answered; a step that fails
+    ''' next step in turn. A step runs after the tick, so a dialog that it opens is answered by the
+    ''' steps after it. Returns the dialogs in the order they were answered; a step that fails
     ''' closes its dialog, and its exception is thrown again here.
     ''' </summary>
     Function Respond(ByVal act As Action, ParamArray steps() As Action(Of Form)) As List(Of Form)
@@ -88,12 +89,15 @@ Friend Module Helpers
                                 For Each f As Form In Application.OpenForms
                                     If answered.Count < steps.Length AndAlso Not TypeOf f Is mainview AndAlso f.Visible AndAlso Not answered.Contains(f) Then
                                         answered.Add(f)
-                                        Try
-                                            steps(answered.Count - 1)(f)
-                                        Catch ex As Exception
-                                            failure = ex
-                                            f.Close()
-                                        End Try
+                                        Dim stepnow As Action(Of Form) = steps(answered.Count - 1)
+                                        f.BeginInvoke(New MethodInvoker(Sub()
+                                                                            Try
+                                                                                stepnow(f)
+                                                                            Catch ex As Exception
+                                                                                failure = ex
+                                                                                f.Close()
+                                                                            End Try
+                                                                        End Sub))
                                         Exit For
                                     End If
                                 Next
