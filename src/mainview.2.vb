@@ -890,9 +890,12 @@ Partial Friend Class mainview
                     disty = CShort(Int(e.Y) - lshp.getPoint(selectedvertex).Y)
 
                     lshp.moveShapeBy(distx, disty, 0, 0, 640, 480)
-                    ' Puts the pointer back on the grabbed vertex, so pointer and vertex stay
-                    ' together whatever moveShapeBy allowed.
-                    Cursor.Position = screen.PointToScreen(lshp.getPoint(selectedvertex))
+                    ' Puts the pointer back on the grabbed vertex when moveShapeBy held the shape
+                    ' back, so pointer and vertex stay together. Moving the pointer raises another
+                    ' MouseMove, so it is moved only when it is not on the vertex already.
+                    If lshp.getPoint(selectedvertex) <> New Point(e.X, e.Y) Then
+                        Cursor.Position = screen.PointToScreen(lshp.getPoint(selectedvertex))
+                    End If
                 End If
                 StatusBar1.Panels(2).Text = CType(startx, String) + " " + CType(starty, String)
                 redraw(Nothing)

@@ -105,10 +105,13 @@ Public Class EditTests
         SetField(mv, "selectedshape", CShort(1))
         Tool(mv, mv.tbbShapeMove)
         Down(mv, 102, 101)
+        Cursor.Position = New Point(5, 5)
         Move(mv, 150, 120)
         Assert.Equal("(150,120)(250,120)(250,220)", Pts(Shp(mv, 1)))
+        Assert.Equal(New Point(5, 5), Cursor.Position)
         Move(mv, 700, 500)
         Assert.Equal("(540,380)(640,380)(640,480)", Pts(Shp(mv, 1)))
+        Assert.NotEqual(New Point(5, 5), Cursor.Position)
         Down(mv, 0, 0, MouseButtons.Right)
         Assert.Equal(mainview.actionEnum.ActionNone, Action())
     End Sub

@@ -1,3 +1,4 @@
+Imports System.Linq
 Imports System.Reflection
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -81,15 +82,16 @@ Friend Module Helpers
     ''' closes its dialog, and its exception is thrown again here.
     ''' </summary>
     Function Respond(ByVal act As Action, ParamArray steps() As Action(Of Form)) As List(Of Form)
-        Dim answered As New List(Of Form)
+        Dim answered As New List(Of Form)(Application.OpenForms.Cast(Of Form))
+        Dim before As Integer = answered.Count
         Dim failure As Exception = Nothing
         Dim tm As New Timer
         tm.Interval = 50
         AddHandler tm.Tick, Sub()
                                 For Each f As Form In Application.OpenForms
-                                    If answered.Count < steps.Length AndAlso Not TypeOf f Is mainview AndAlso f.Visible AndAlso Not answered.Contains(f) Then
+                                    If answered.Count - before < steps.Length AndAlso f.Modal AndAlso f.Visible AndAlso Not answered.Contains(f) Then
                                         answered.Add(f)
-                                        Dim stepnow As Action(Of Form) = steps(answered.Count - 1)
+                                        Dim stepnow As Action(Of Form) = steps(answered.Count - before - 1)
                                         f.BeginInvoke(New MethodInvoker(Sub()
                                                                             Try
                                                                                 stepnow(f)
@@ -109,7 +111,7 @@ Friend Module Helpers
             tm.Dispose()
         End Try
         If failure IsNot Nothing Then Throw failure
-        Return answered
+        Return answered.GetRange(before, answered.Count - before)
     End Function
 
     ''' <summary>

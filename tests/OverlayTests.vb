@@ -69,6 +69,7 @@ Public Class OverlayTests
         Dim img As String = MakeImage()
         Create(Sub(d)
                    d.TabControl1.SelectedTab = d.FromImage
+                   d.OpenFileDialog1.InitialDirectory = folder
                    d.butLoadImage.PerformClick()
                    Assert.Equal("100", d.txtWidthImage.Text)
                    d.txtXImage.Text = "10"
