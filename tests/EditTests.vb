@@ -1,11 +1,5 @@
 Public Class EditTests
-    Implements IDisposable
-
-    Private ReadOnly mv As mainview = StartMain()
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        mv.Close()
-    End Sub
+    Inherits WithView
 
     Private Function Action() As mainview.actionEnum
         Return CType(GetField(mv, "action"), mainview.actionEnum)

@@ -1,20 +1,7 @@
 Imports System.Xml
 
 Public Class FileTests
-    Implements IDisposable
-
-    Private ReadOnly folder As String = IO.Path.Combine(IO.Path.GetTempPath, "ve" & Guid.NewGuid.ToString("N"))
-    Private ReadOnly mv As mainview
-
-    Public Sub New()
-        IO.Directory.CreateDirectory(folder)
-        mv = StartMain()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        mv.Close()
-        IO.Directory.Delete(folder, True)
-    End Sub
+    Inherits WithView
 
     Private Function MakeImage(ByVal path As String, ByVal col As Color) As String
         Using b As New Bitmap(640, 480)
@@ -81,6 +68,14 @@ Public Class FileTests
         Assert.Equal("goto hall", door("onclick").InnerText)
         Assert.Equal("Window", CType(spots(1), XmlElement).GetAttribute("name"))
         Assert.Equal("ViewEdit - lobby.veu", mv.Text)
+    End Sub
+
+    <Fact>
+    Sub SaveWriteErrorShowsErrorDialog()
+        Dim path As String = IO.Path.Combine(folder, "missing", "x.veu")
+        Dim shown As List(Of Form) = Respond(Sub() CallPrivate(mv, "savefile", path), Press("OK"))
+        Assert.IsType(Of frmException)(shown(0))
+        Assert.Contains(path, CType(shown(0), frmException).msglabel.Text)
     End Sub
 
     <Fact>

@@ -3,6 +3,27 @@ Imports System.Reflection
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
+''' Each test starts the main view afresh, with a folder of its own for files; both go at the end.
+''' </summary>
+Public MustInherit Class WithView
+    Implements IDisposable
+
+    Friend ReadOnly folder As String = IO.Path.Combine(IO.Path.GetTempPath, "ve" & Guid.NewGuid.ToString("N"))
+    Friend ReadOnly mv As mainview
+
+    Protected Sub New()
+        IO.Directory.CreateDirectory(folder)
+        mv = StartMain()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mv.Close()
+        mainview.overlayObj = Nothing
+        IO.Directory.Delete(folder, True)
+    End Sub
+End Class
+
+''' <summary>
 ''' Drives the program as a user does: events are raised on the controls, so the handlers that
 ''' the program joins to them run; modal dialogs are answered by a timer while they are open.
 ''' </summary>

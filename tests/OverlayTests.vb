@@ -1,19 +1,5 @@
 Public Class OverlayTests
-    Implements IDisposable
-
-    Private ReadOnly folder As String = IO.Path.Combine(IO.Path.GetTempPath, "ve" & Guid.NewGuid.ToString("N"))
-    Private ReadOnly mv As mainview
-
-    Public Sub New()
-        IO.Directory.CreateDirectory(folder)
-        mv = StartMain()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        mv.Close()
-        mainview.overlayObj = Nothing
-        IO.Directory.Delete(folder, True)
-    End Sub
+    Inherits WithView
 
     ''' <summary>
     ''' A 100x80 white image with a red square from (20,20) to (59,59).
