@@ -28,6 +28,16 @@ Public Class FileTests
         b.setScript("look")
     End Sub
 
+    ''' <summary>
+    ''' The view of MakeView, written by the program's own savefile to lobby.veu.
+    ''' </summary>
+    Private Function SavedView() As String
+        MakeView()
+        Dim path As String = IO.Path.Combine(folder, "lobby.veu")
+        CallPrivate(mv, "savefile", path)
+        Return path
+    End Function
+
     Private Function Open(ByVal path As String, ParamArray more() As Action(Of Form)) As List(Of Form)
         Dim steps As New List(Of Action(Of Form)) From {Press("Yes"), Pick(path)}
         steps.AddRange(more)
@@ -81,9 +91,7 @@ Public Class FileTests
     <Fact>
     Sub OpenViewReadsItBackWithImageFromItsFolder()
         MakeImage(IO.Path.Combine(folder, "bg.png"), Color.Red)
-        MakeView()
-        Dim path As String = IO.Path.Combine(folder, "lobby.veu")
-        CallPrivate(mv, "savefile", path)
+        Dim path As String = SavedView()
         Open(path)
         Assert.Equal("Lobby", mv.viewname)
         Assert.Equal("play <music>", mv.onloadscript)
@@ -102,9 +110,7 @@ Public Class FileTests
 
     <Fact>
     Sub OpenViewWithMissingImageWarnsAndKeepsShapes()
-        MakeView()
-        Dim path As String = IO.Path.Combine(folder, "lobby.veu")
-        CallPrivate(mv, "savefile", path)
+        Dim path As String = SavedView()
         Dim shown As List(Of Form) = Open(path, Press("OK"))
         Assert.Equal(3, shown.Count)
         Assert.Equal(2, mv.getShapeList.Count)
@@ -164,9 +170,7 @@ Public Class FileTests
 
     <Fact>
     Sub DroppedViewOpensAndTwoAreRefused()
-        MakeView()
-        Dim path As String = IO.Path.Combine(folder, "lobby.veu")
-        CallPrivate(mv, "savefile", path)
+        Dim path As String = SavedView()
         Respond(Sub() mv.newview.PerformClick(), Press("Yes"))
         Dim one As New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {path}), 0, 0, 0, DragDropEffects.All, DragDropEffects.None)
         Raise(mv, "OnDragEnter", one)
