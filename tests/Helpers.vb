@@ -143,10 +143,17 @@ Friend Module Helpers
     End Function
 
     ''' <summary>
-    ''' A step that types path into a file dialog's name box and presses Open or Save.
+    ''' A step that types path into a file dialog's name box and presses Open or Save. It first
+    ''' lets the dialog's thumbnail thread finish: under Mono, closing the dialog while that thread
+    ''' waits on the window for an image file of the folder deadlocks both.
     ''' </summary>
     Function Pick(ByVal path As String) As Action(Of Form)
         Return Sub(f)
+                   Dim settle As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew
+                   Do While settle.ElapsedMilliseconds < 300
+                       Application.DoEvents()
+                       Threading.Thread.Sleep(10)
+                   Loop
                    For Each c As Control In f.Controls
                        If c.GetType Is GetType(ComboBox) AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = path
                    Next
