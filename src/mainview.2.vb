@@ -889,7 +889,7 @@ Partial Friend Class mainview
                     distx = CShort(Int(e.X) - lshp.getPoint(selectedvertex).X)
                     disty = CShort(Int(e.Y) - lshp.getPoint(selectedvertex).Y)
 
-                    lshp.moveShapeBy(distx, disty, 0, 0, 640, 480)
+                    lshp.moveShapeBy(distx, disty, 0, 0, 639, 479)
                     ' Puts the pointer back on the grabbed vertex when moveShapeBy held the shape
                     ' back, so pointer and vertex stay together. Moving the pointer raises another
                     ' MouseMove, so it is moved only when it is not on the vertex already.

@@ -104,7 +104,7 @@ Public Class EditTests
         Assert.Equal("(150,120)(250,120)(250,220)", Pts(Shp(mv, 1)))
         Assert.Equal(New Point(5, 5), Cursor.Position)
         Move(mv, 700, 500)
-        Assert.Equal("(540,380)(640,380)(640,480)", Pts(Shp(mv, 1)))
+        Assert.Equal("(539,379)(639,379)(639,479)", Pts(Shp(mv, 1)))
         Assert.NotEqual(New Point(5, 5), Cursor.Position)
         Down(mv, 0, 0, MouseButtons.Right)
         Assert.Equal(mainview.actionEnum.ActionNone, Action())
