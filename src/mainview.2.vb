@@ -1421,6 +1421,7 @@ myerror:
         Dim clb As Bitmap
         viewname = "View"
         viewfilename = ""
+        imgfile = ""
         onloadscript = ""
         selectedshape = 0
         updatenumvertex(Nothing)
@@ -1429,7 +1430,9 @@ myerror:
         Do While holder.Count > 0
             holder.Remove(1)
         Loop
-        ' Uses the same fill colour as clearBitmap. Callers redraw afterwards to show it.
+        ' Uses the same fill colour as clearBitmap. Callers redraw afterwards to show it. A new
+        ' bitmap, since the loaded image may be indexed, which Graphics.FromImage refuses.
+        _imgBuffer = New Bitmap(640, 480)
         Graphics.FromImage(_imgBuffer).Clear(ColorTranslator.FromOle(&H999999))
         screen.Invalidate()
     End Sub

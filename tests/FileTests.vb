@@ -47,10 +47,18 @@ Public Class FileTests
     <Fact>
     Sub NewViewEmptiesTheView()
         MakeView()
+        Dim img As String = IO.Path.Combine(folder, "palette.bmp")
+        Using b As New Bitmap(640, 480, Imaging.PixelFormat.Format8bppIndexed)
+            b.Save(img, Imaging.ImageFormat.Bmp)
+        End Using
+        Respond(Sub() mv.loadnewbaseimage.PerformClick(), Pick(img))
+        Assert.Equal(Imaging.PixelFormat.Format8bppIndexed, CType(GetField(mv, "_imgBuffer"), Bitmap).PixelFormat)
         Respond(Sub() mv.newview.PerformClick(), Press("Yes"))
         Assert.Equal(0, mv.getShapeList.Count)
         Assert.Equal("View", mv.viewname)
         Assert.Equal("", mv.onloadscript)
+        Assert.Equal("", GetField(mv, "imgfile"))
+        Assert.Equal(&HFF999999, Base(320, 240).ToArgb)
         Assert.Equal("ViewEdit", mv.Text)
     End Sub
 
