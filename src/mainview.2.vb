@@ -1085,9 +1085,9 @@ Partial Friend Class mainview
         If String.Compare(CType(buff, String), "VIEW") = 0 Then
             'this is the old file
             Try
+                ' loadfileold reports its own errors and sets the name and title only when it
+                ' read the view whole.
                 loadfileold(fname)
-                viewfilename = fname
-                Me.Text = "ViewEdit - " + fileFromPath(viewfilename)
             Catch ex As Exception
                 Dim X As frmException = New frmException("There was an error parsing file: " + fname, ex)
                 X.ShowDialog(Me)
@@ -1286,6 +1286,7 @@ Partial Friend Class mainview
                 MsgBox("Error in file" + Chr(13) + Chr(10) + "Expecting ONLOADEND", MsgBoxStyle.OkOnly, "Open View")
                 FileClose(1)
                 cleanview()
+                Exit Sub
             End If
         Loop
         'Read the hotspots
@@ -1393,6 +1394,7 @@ Partial Friend Class mainview
                         MsgBox("Error in file" + Chr(13) + Chr(10) + "Expecting ONCLICKEND", MsgBoxStyle.OkOnly, "Open View")
                         FileClose(1)
                         cleanview()
+                        Exit Sub
                     End If
                 Loop
 
@@ -1409,6 +1411,8 @@ Partial Friend Class mainview
             Loop
         Loop
         FileClose(1)
+        viewfilename = fname
+        Me.Text = "ViewEdit - " + fileFromPath(viewfilename)
         Exit Sub
 myerror:
         MsgBox("Error Loading file" + Chr(13) + Chr(10) + CStr(Err.Number) + " : " + Err.Description, MsgBoxStyle.OkOnly, "Open View")

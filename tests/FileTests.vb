@@ -174,6 +174,12 @@ Public Class FileTests
         Assert.Equal(4, shown.Count)
         Assert.Equal(0, mv.getShapeList.Count)
         Assert.Equal("View", mv.viewname)
+        Assert.Equal("ViewEdit", mv.Text)
+        IO.File.WriteAllText(path, "VIEW Cellar" & vbCrLf & "BASEIMAGE" & vbCrLf & "ONLOADSTART" & vbCrLf & "ONLOADEND" & vbCrLf &
+            "HOTSPOTSTART Stairs" & vbCrLf & "CURSOR 2" & vbCrLf & "COORD (10,20),(30,20),(30,40)" & vbCrLf &
+            "ONCONDITION ()" & vbCrLf & "ONCLICKSTART" & vbCrLf & "goto hall" & vbCrLf)
+        Assert.Equal(4, Open(path, Press("OK"), Press("OK"), Press("OK")).Count)
+        Assert.Equal(0, mv.getShapeList.Count)
     End Sub
 
     <Fact>
