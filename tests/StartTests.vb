@@ -24,7 +24,7 @@ Public Class StartTests
         Dim mv As mainview = StartMain()
         Try
             Dim shown As List(Of Form) = Respond(Sub() mv.about.PerformClick(), Press("OK"))
-            Assert.IsType(Of frmAbout)(shown(0))
+            Assert.Equal("Version 1.0.0", CType(shown(0), frmAbout).versionlabel.Text)
             Assert.True(shown(0).IsDisposed)
         Finally
             mv.Close()
