@@ -1071,7 +1071,7 @@ Partial Friend Class mainview
     End Function
 
     Private Sub loadfile(ByRef fname As String)
-        Dim sr As New IO.StreamReader(fname)
+        Dim sr As IO.StreamReader = Nothing
         Dim buff(3) As Char
         Dim I, j As Integer
         Dim xmlfile As XmlDocument
@@ -1079,9 +1079,22 @@ Partial Friend Class mainview
 
         ' A file of fewer than 4 characters leaves Chr(0) in the rest of buff and goes down the
         ' XML path. The test is case sensitive, so only "VIEW" selects the old format.
-        sr.ReadBlock(buff, 0, 4)
-        ' Closed before either parser opens the file again.
-        sr.Close()
+        Try
+            sr = New IO.StreamReader(fname)
+            sr.ReadBlock(buff, 0, 4)
+        Catch ex As Exception
+            ' A file that cannot be read, such as one locked or without read rights, leaves an
+            ' empty view.
+            Dim X As frmException = New frmException("There was an error reading file: " + fname, ex)
+            X.ShowDialog(Me)
+            X.Dispose()
+            X = Nothing
+            cleanview()
+            Exit Sub
+        Finally
+            ' Closed before either parser opens the file again.
+            If sr IsNot Nothing Then sr.Close()
+        End Try
         If String.Compare(CType(buff, String), "VIEW") = 0 Then
             'this is the old file
             Try

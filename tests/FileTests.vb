@@ -135,6 +135,16 @@ Public Class FileTests
     End Sub
 
     <Fact>
+    Sub LockedViewShowsErrorDialogAndLeavesEmptyView()
+        Dim path As String = SavedView()
+        Using lock As New IO.FileStream(path, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None)
+            Dim shown As List(Of Form) = Open(path, Press("OK"))
+            Assert.IsType(Of frmException)(shown(2))
+        End Using
+        Assert.Equal(0, mv.getShapeList.Count)
+    End Sub
+
+    <Fact>
     Sub OldTextViewOpensWithImageFromProgramFolder()
         Dim img As String = IO.Path.Combine(Microsoft.VisualBasic.Compatibility.VB6.GetPath, "old" & Guid.NewGuid.ToString("N") & ".png")
         MakeImage(img, Color.Blue)
