@@ -165,7 +165,7 @@ Partial Friend Class hotprop
                 y = 0
             End Try
 
-            If y > mainview.getMain.screen.Size.Width Then
+            If y > mainview.getMain.screen.Size.Height Then
                 y = mainview.getMain.screen.Size.Height
             End If
 
