@@ -103,8 +103,10 @@ Friend Class shape
             points(i) = points(i + 1)
         Next
         npoint = npoint - 1
-        ReDim Preserve points(npoint - 1)
-        calcInfo()
+        ' Deleting the last point leaves the one empty slot of a new shape, for addPoint to fill;
+        ' calcInfo needs at least one point.
+        ReDim Preserve points(Math.Max(npoint - 1, 0))
+        If npoint > 0 Then calcInfo()
     End Sub
 
     Public Sub setPoint(ByVal p As Drawing.Point, ByVal pos As Int16)
