@@ -817,6 +817,8 @@ Partial Friend Class mainview
                         f = New Font("Arial", 12, FontStyle.Regular, GraphicsUnit.Pixel)
                         _backbuffergraph.DrawString(tempshape.getName, f, New SolidBrush(linecolor), ftempx, ftempy - (f.Height / 2), sf)
                     End If
+                    f.Dispose()
+                    sf.Dispose()
                 End If
             Next
 
@@ -946,8 +948,8 @@ Partial Friend Class mainview
 #Region "More Build File"
 
     Private Sub savefile(ByRef fname As String)
+        Dim xmlwriter As XmlTextWriter = Nothing
         Try
-            Dim xmlwriter As XmlTextWriter
             Dim I, X, nx As Integer
             Dim lshp As shape
 
@@ -1012,6 +1014,11 @@ Partial Friend Class mainview
             ' viewfilename before calling here.
             Me.Text = "ViewEdit - " + fileFromPath(viewfilename)
         Catch ex As Exception
+            ' Closing releases the file; a second error on the way out adds nothing to the first.
+            Try
+                If xmlwriter IsNot Nothing Then xmlwriter.Close()
+            Catch
+            End Try
             Dim X As frmException = New frmException("There was an error writing file: " + fname, ex)
             X.ShowDialog(Me)
             X.Dispose()
@@ -1159,6 +1166,7 @@ Partial Friend Class mainview
                         MessageBox.Show("Cannot load base image or no base image associated with view", "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Else
                         ' A missing image only gives a warning. The shapes still load.
+                        _imgBuffer.Dispose()
                         _imgBuffer = Bitmap.FromFile(tstr)
                     End If
                 End If
@@ -1276,6 +1284,7 @@ Partial Friend Class mainview
             If Dir(Microsoft.VisualBasic.Compatibility.VB6.GetPath + IO.Path.DirectorySeparatorChar + imgfile) = "" Then
                 MsgBox("Cannot load base image or no base image associated with view", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "Warning")
             Else
+                _imgBuffer.Dispose()
                 _imgBuffer = Bitmap.FromFile(Microsoft.VisualBasic.Compatibility.VB6.GetPath + IO.Path.DirectorySeparatorChar + imgfile)
             End If
         End If
@@ -1450,7 +1459,9 @@ myerror:
         ' Uses the same fill colour as clearBitmap. Callers redraw afterwards to show it. A new
         ' bitmap, since the loaded image may be indexed, which Graphics.FromImage refuses.
         _imgBuffer = New Bitmap(640, 480)
-        Graphics.FromImage(_imgBuffer).Clear(ColorTranslator.FromOle(&H999999))
+        Using g As Graphics = Graphics.FromImage(_imgBuffer)
+            g.Clear(ColorTranslator.FromOle(&H999999))
+        End Using
         screen.Invalidate()
     End Sub
     Private Sub paintbutton()

@@ -119,6 +119,7 @@ Friend Class overlay
 
         g = Graphics.FromImage(bm)
         g.Clear(col)
+        g.Dispose()
         width = w
         height = h
         ' Only this method sets bgcol.
@@ -142,7 +143,10 @@ Friend Class overlay
         r1 = New Rectangle(0, 0, w, h)
         r2 = New Rectangle(x, y, w, h)
 
-        Graphics.FromImage(bm).DrawImage(bmSrc, r1, r2, GraphicsUnit.Pixel)
+        Using g As Graphics = Graphics.FromImage(bm)
+            g.DrawImage(bmSrc, r1, r2, GraphicsUnit.Pixel)
+        End Using
+        bmSrc.Dispose()
         ' The background colour is the one at the region's top-left corner.
         bm.MakeTransparent(bm.GetPixel(0, 0))
 

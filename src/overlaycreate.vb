@@ -58,6 +58,7 @@ Friend Class overlaycreate
             Try
                 If Not tmp = "" Then
                     myimage = New Bitmap(tmp)
+                    If Me.PictureBox1.Image IsNot Nothing Then Me.PictureBox1.Image.Dispose()
                     Me.PictureBox1.Image = myimage
                     ' Size fields start at the image's own pixel size and may be edited before OK.
                     Me.txtWidthImage.Text = myimage.Width
