@@ -3,7 +3,7 @@ Option Explicit On
 Imports Microsoft.VisualBasic.Compatibility
 Imports System.Runtime.InteropServices
 Imports System.IO
-Module Module1
+Module Utilities
 
     ''' <summary>
     ''' A file that exists but is empty is deleted and reported as missing, so a True result always
