@@ -337,7 +337,7 @@ Partial Friend Class mainview
     ''' <summary>
     ''' One handler serves all ten size items. Only the clicked item stays checked.
     ''' </summary>
-    Private Sub menuVertexSize5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuVertexSize5.Click, menuVertexSize10.Click, menuVertexSize15.Click, menuVertexSize20.Click, menuVertexSize25.Click, menuVertexSize30.Click, menuVertexSize35.Click, menuVertexSize40.Click, menuVertexSize45.Click, menuVertexSize50.Click
+    Private Sub menuVertexSize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuVertexSize5.Click, menuVertexSize10.Click, menuVertexSize15.Click, menuVertexSize20.Click, menuVertexSize25.Click, menuVertexSize30.Click, menuVertexSize35.Click, menuVertexSize40.Click, menuVertexSize45.Click, menuVertexSize50.Click
         menuVertexSize5.Checked = False
         menuVertexSize10.Checked = False
         menuVertexSize15.Checked = False
@@ -373,7 +373,7 @@ Partial Friend Class mainview
 
 #Region "Mouse Draw Events"
 
-    Private Sub Form1_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+    Private Sub mainview_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim tstr As String
         'save reference to form in a shared field
         'so that it can be accessed by other classes in this namespace
@@ -422,7 +422,7 @@ Partial Friend Class mainview
 
     End Sub
 
-    Private Sub Form1_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed
+    Private Sub mainview_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed
 
         _backbuffergraph.Dispose()
         _imgbuffergraph.Dispose()

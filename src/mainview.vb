@@ -41,7 +41,7 @@ Friend Class mainview
 #End Region
 
     ''' <summary>
-    ''' Set in Form1_Load, so getMain returns Nothing until the form has loaded.
+    ''' Set in mainview_Load, so getMain returns Nothing until the form has loaded.
     ''' </summary>
     Private Shared mainform As mainview
 

@@ -23,7 +23,7 @@ Friend Class overlay
     ''' Expects space-separated tokens: a skipped keyword, then handle, file, x, y and z. Width and
     ''' height are left unchanged.
     ''' </summary>
-    Public Sub fromScript(ByRef str_Renamed As String)
+    Public Sub fromScript(ByRef script As String)
         Dim i As Short
         Dim a As String
         Dim r_str As String
@@ -31,7 +31,7 @@ Friend Class overlay
 
         ' The added space ends the last token, so z is read even when it is the final word on the
         ' line.
-        r_str = Trim(str_Renamed) & " "
+        r_str = Trim(script) & " "
 
         Try
 

@@ -18,11 +18,11 @@ Friend Class overlaycreate
 		Me.Close()
 		mainview.getMain.screen.Refresh()
 	End Sub
-	Private Sub overlayprop_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+	Private Sub overlaycreate_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
 	End Sub
 
-    Private Sub OKButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles butOKScript.Click
+    Private Sub butOKScript_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles butOKScript.Click
         Dim over As New overlay
         over.fromScript(Me.txtScript.Text)
         ' An empty handle means the script gave no overlay, so the dialog stays open and
