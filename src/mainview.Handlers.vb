@@ -298,28 +298,24 @@ Partial Friend Class mainview
     End Sub
 
     Public Sub shownames_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles shownames.Click
-        Const TRUE1 As Boolean = True
-        Const FALSE1 As Boolean = False
 
-        If showname = TRUE1 Then
-            showname = FALSE1
+        If showname Then
+            showname = False
         Else
-            showname = TRUE1
+            showname = True
         End If
         shownames.Checked = showname
         redraw(Nothing)
     End Sub
     Public Sub showpolygon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles showpolygon.Click
-        Const TRUE1 As Boolean = True
-        Const FALSE1 As Boolean = False
 
-        If showpoly = TRUE1 Then
-            showpoly = FALSE1
+        If showpoly Then
+            showpoly = False
             ' Hiding polygons also drops the selection, so no edit can target a shape that is not
             ' drawn.
             selectedshape = 0
         Else
-            showpoly = TRUE1
+            showpoly = True
         End If
         showpolygon.Checked = showpoly
         redraw(Nothing)
@@ -439,7 +435,6 @@ Partial Friend Class mainview
         Dim ptr As Integer
         Dim tempx, tempy, X1, X2, Y1, Y2 As Short
         Dim tempcur As shape
-        Dim cont As Boolean = True
 
         ' MouseButtons.Left is &H100000 (2^20), so Left gives 1 and Right (&H200000) gives 2. Left
         ' and right together give 3, which matches neither branch.
@@ -617,7 +612,7 @@ Partial Friend Class mainview
                     showpoly = True
                     showpolygon.Checked = True
                     redraw(Nothing)
-                ElseIf startdraw = cont Then
+                ElseIf startdraw Then
                     ' Closing always uses a fixed 20 pixels, not selectRadius.
                     X1 = CType(lastshp.getPoint(0).X, Short)
                     Y1 = CType(lastshp.getPoint(0).Y, Short)
@@ -676,13 +671,12 @@ Partial Friend Class mainview
                         lastshp.addPoint(CShort(Int(e.X)), CShort(Int(e.Y)))
                     End If
                 End If
-                If lastshp Is Nothing = True Then
-                Else
+                If lastshp IsNot Nothing Then
                     updatenumvertex(lastshp)
                 End If
                 redraw(Nothing)
             End If
-            If (button = 2) And startdraw = cont Then
+            If (button = 2) And startdraw Then
                 ' A right click while drawing removes the last vertex. When only one vertex is
                 ' left, the shape is dropped and draw mode ends.
                 If lastshp.numPoint = 1 Then
@@ -745,7 +739,6 @@ Partial Friend Class mainview
         Dim sf As StringFormat
         Dim f As Font
         Dim grayscale As Integer
-        Const cont As Boolean = True
         Dim p2, curp1, curp2, p1 As Point
 
         ' Every frame starts from the base image, which erases the previous frame.
@@ -754,12 +747,12 @@ Partial Friend Class mainview
         StatusBar1.Panels(0).Text = "No. Shp: " + Str(holder.Count)
 
         'Draw overlay
-        If overlayObj Is Nothing = False Then
+        If overlayObj IsNot Nothing Then
             ' The overlay goes over the base image and under the polygons.
             _backbuffergraph.DrawImageUnscaled(overlayObj.getBitmap, overlayObj.getX, overlayObj.getY)
         End If
 
-        If showpoly = cont Then
+        If showpoly Then
             nx = CShort(holder.Count)
             shapename.Text = ""
             For X = 1 To nx
@@ -796,7 +789,7 @@ Partial Friend Class mainview
                     _backbuffergraph.DrawPolygon(pen1, tempshape.getPoints)
                 End If
 
-                If showname = cont Then
+                If showname Then
                     '***** Shape name
 
                     'center the name on the center of the shape
@@ -824,7 +817,7 @@ Partial Friend Class mainview
 
             ' Only the open edges of the shape being drawn are shown. The closing edge appears
             ' once the shape is added to holder.
-            If startdraw = cont Then
+            If startdraw Then
                 'Show a tempory line while drawing
                 ptr = lastshp.numPoint
                 For X = 0 To ptr - 2
@@ -833,7 +826,7 @@ Partial Friend Class mainview
             End If
         End If
 
-        If curshpForPartialRedraw Is Nothing = False Then
+        If curshpForPartialRedraw IsNot Nothing Then
             'Draw line of new shape
             ptr = curshpForPartialRedraw.numPoint
             _backbuffergraph.DrawLine(pen1, curshpForPartialRedraw.getPoint(ptr - 1).X, curshpForPartialRedraw.getPoint(ptr - 1).Y, curxForPartialRedraw, curyForPartialRedraw)
@@ -852,7 +845,6 @@ Partial Friend Class mainview
         Dim visibleX As Integer
         Dim visibleY As Integer
         Dim lshp As shape
-        Const cont As Boolean = True
         Dim p As Point
         Dim distx, disty As Short
 
@@ -925,7 +917,7 @@ Partial Friend Class mainview
             End If
         End If
         ' The rubber band follows every move while drawing, whether or not a button is held.
-        If startdraw = cont Then
+        If startdraw Then
             redraw(lastshp, e.X, e.Y)
         End If
         ' Queues screen_Paint, which copies the same _backBuffer.
@@ -1142,10 +1134,8 @@ Partial Friend Class mainview
                         ElseIf xmlbase.ChildNodes.Item(I).Name = "hotspots" Then
                             spotsnode = xmlbase.ChildNodes.Item(I)
                             For j = 0 To spotsnode.ChildNodes.Count - 1
-                                Dim tshape As shape = Nothing
-                                tshape = buildShp(spotsnode.ChildNodes.Item(j))
-                                If tshape Is Nothing Then
-                                Else
+                                Dim tshape As shape = buildShp(spotsnode.ChildNodes.Item(j))
+                                If tshape IsNot Nothing Then
                                     holder.Add(tshape)
                                 End If
                             Next
@@ -1245,8 +1235,6 @@ Partial Friend Class mainview
     Private Sub loadfileold(ByRef fname As String)
         Dim buf, buf2, buf3, tempval As String
         Dim X1, Y1, p As Short
-        Const TRUE1 As Boolean = True
-        Const FALSE1 As Boolean = False
         ' Any runtime error, including reading past the end of the file, jumps to myerror. That
         ' path clears the view and closes file 1.
         On Error GoTo myerror
@@ -1370,9 +1358,9 @@ Partial Friend Class mainview
                         Y1 = CShort(Trim(tempval))
                         tempval = ""
                         sel.addPoint(X1, Y1)
-                        inpolyline = FALSE1
+                        inpolyline = False
                     ElseIf Mid(buf2, p, 1) = "," Then
-                        If inpolyline = True Then
+                        If inpolyline Then
                             X1 = CShort(Trim(tempval))
                             tempval = ""
                         Else
@@ -1466,31 +1454,29 @@ myerror:
     End Sub
     Private Sub paintbutton()
         Dim X As Integer
-        Const TRUE1 As Boolean = True
-        Const FALSE1 As Boolean = False
 
         ' Buttons are matched by their Tag strings, so the tags must match the Designer. Every
         ' button is released first, so at most one stays pushed. A toggle button clicked without
         ' effect, such as Shape Move with nothing selected, ends up unpushed.
         For X = 0 To ToolBar1.Buttons.Count - 1
-            ToolBar1.Buttons(X).Pushed = FALSE1
+            ToolBar1.Buttons(X).Pushed = False
             If (CType(ToolBar1.Buttons(X).Tag, String) = "tbbShapeDraw") And (action = actionEnum.ActionDrawShape) Then
-                ToolBar1.Buttons(X).Pushed = TRUE1
+                ToolBar1.Buttons(X).Pushed = True
             End If
             If (CType(ToolBar1.Buttons(X).Tag, String) = "tbbShapeSelect") And (action = actionEnum.ActionSelectShape) Then
-                ToolBar1.Buttons(X).Pushed = TRUE1
+                ToolBar1.Buttons(X).Pushed = True
             End If
             If (CType(ToolBar1.Buttons(X).Tag, String) = "tbbVertexMove") And (action = actionEnum.ActionMovePoint) Then
-                ToolBar1.Buttons(X).Pushed = TRUE1
+                ToolBar1.Buttons(X).Pushed = True
             End If
             If (CType(ToolBar1.Buttons(X).Tag, String) = "tbbVertexDelete") And (action = actionEnum.ActionDeletePoint) Then
-                ToolBar1.Buttons(X).Pushed = TRUE1
+                ToolBar1.Buttons(X).Pushed = True
             End If
             If (CType(ToolBar1.Buttons(X).Tag, String) = "tbbVertexInsert") And (action = actionEnum.ActionInsertPoint) Then
-                ToolBar1.Buttons(X).Pushed = TRUE1
+                ToolBar1.Buttons(X).Pushed = True
             End If
             If (CType(ToolBar1.Buttons(X).Tag, String) = "tbbShapeMove") And (action = actionEnum.ActionMoveShape) Then
-                ToolBar1.Buttons(X).Pushed = TRUE1
+                ToolBar1.Buttons(X).Pushed = True
             End If
         Next X
     End Sub

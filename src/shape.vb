@@ -262,8 +262,6 @@ Friend Class shape
     ''' neighbour. With fewer than four points the shape always counts as simple.
     ''' </summary>
     Public Function calcSimple() As Boolean
-        Dim ret As Boolean
-        ret = True
         Dim i As Short
         Dim p1 As Drawing.Point
         Dim p2 As Drawing.Point
@@ -279,7 +277,7 @@ Friend Class shape
             For j = 2 To mx - 2
                 p3 = getPoint((i + j) Mod mx)
                 p4 = getPoint((i + j + 1) Mod mx)
-                If LineIntersect(p1, p2, p3, p4) = ret Then
+                If LineIntersect(p1, p2, p3, p4) Then
                     calcSimple = False
                     Exit Function
                 End If
