@@ -55,8 +55,7 @@ Partial Friend Class mainview
             ' The clone copies the name, condition, cursor, script and vertex coordinates. It sits
             ' exactly on top of the original until it is dragged.
             Dim lastshp As shape = New shape
-            Dim cursh As shape = New shape
-            Dim p As Drawing.Point
+            Dim cursh As shape
             lastshp.makeshape()
             cursh = CType(holder.Item(selectedshape), shape)
             'carry over the variables to the new shape
@@ -191,17 +190,10 @@ Partial Friend Class mainview
             If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
                 Dim tstr As String = OpenFileDialog1.FileName
                 If tstr <> "" Then
-                    Dim i, slash As Integer
                     cleanview()
                     ' loadfile reports its own errors and calls cleanview on failure, so no
                     ' exception reaches this handler.
                     loadfile(tstr)
-                    For i = 1 To Len(tstr)
-                        If Mid(tstr, i, 1) = "\" Or Mid(tstr, i, 1) = "/" Then
-                            slash = i
-                        End If
-                    Next i
-                    Dim viewname As String = Mid(tstr, slash + 1)
                     selectedshape = 0
                     redraw(Nothing)
                 End If
@@ -260,7 +252,6 @@ Partial Friend Class mainview
         If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
             fname = SaveFileDialog1.FileName
             If fname <> "" Then
-                Dim i, slash As Integer
                 Dim file As String = fname
                 Dim postfix As String = ""
                 ' Appends .veu unless the name already ends in it, ignoring case. "map" becomes
@@ -276,11 +267,6 @@ Partial Friend Class mainview
                 ' set even if the write fails.
                 viewfilename = file
                 savefile(file)
-                For i = 1 To Len(file)
-                    If Mid(file, i, 1) = "\" Or Mid(file, i, 1) = "/" Then
-                        slash = i
-                    End If
-                Next i
             End If
         End If
     End Sub
@@ -430,16 +416,15 @@ Partial Friend Class mainview
     End Sub
 
     Private Sub screen_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles screen.MouseDown
-        Dim button, newSelectedVertex, shift As Short
+        Dim button As Short
         Dim lshp As shape
         Dim ptr As Integer
-        Dim tempx, tempy, X1, X2, Y1, Y2 As Short
+        Dim tempx, X1, X2, Y1, Y2 As Short
         Dim tempcur As shape
 
         ' MouseButtons.Left is &H100000 (2^20), so Left gives 1 and Right (&H200000) gives 2. Left
         ' and right together give 3, which matches neither branch.
         button = CType(e.Button \ (2 ^ 20), Short)
-        shift = CType(Control.ModifierKeys \ (2 ^ 16), Short)
         tempcur = Nothing
         StatusBar1.Panels(3).Text = "(" + Trim(Str(Int(e.X))) + ", " + Trim(Str(Int(e.Y))) + ")"
         ' The mode blocks are separate Ifs, not ElseIf. A block that changes action lets a later
@@ -632,7 +617,6 @@ Partial Friend Class mainview
                                 Y1 = CType(lastshp.getPoint(0).Y, Short)
                                 X2 = CType(lastshp.getPoint(1).X, Short)
                                 Y2 = CType(lastshp.getPoint(1).Y, Short)
-                                lastshp = Nothing
                                 lastshp = New shape
                                 lastshp.makeshape()
                                 lastshp.addPoint(X1, Y1)
@@ -732,14 +716,13 @@ Partial Friend Class mainview
         Dim X As Short
         Dim I As Short
         Dim ptr, nx As Short
-        Dim tempshape, curshp As shape
+        Dim tempshape As shape
         Dim pen1 As New Pen(linecolor, 1)
         Dim pen2 As New Pen(linecolor, 2)
         Dim ftempx, ftempy As Short
         Dim sf As StringFormat
         Dim f As Font
         Dim grayscale As Integer
-        Dim p2, curp1, curp2, p1 As Point
 
         ' Every frame starts from the base image, which erases the previous frame.
         _backbuffergraph.DrawImageUnscaled(_imgBuffer, 0, 0)
@@ -841,19 +824,13 @@ Partial Friend Class mainview
 
 #Region "Mouse Move Event"
     Private Sub screen_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles screen.MouseMove
-        Dim button, newSelectedVertex, shift As Short
-        Dim visibleX As Integer
-        Dim visibleY As Integer
+        Dim button As Short
         Dim lshp As shape
-        Dim p As Point
         Dim distx, disty As Short
 
         ' During a move e.Button holds the buttons still pressed, so 1 means dragging with the
         ' left button.
         button = CType(e.Button \ (2 ^ 20), Short)
-        shift = CType(Control.ModifierKeys \ (2 ^ 16), Short)
-        visibleX = e.X
-        visibleY = e.Y
         StatusBar1.Panels(3).Text = "(" + Trim(Str(Int(e.X))) + ", " + Trim(Str(Int(e.Y))) + ")"
         If action = actionEnum.ActionMoveOverlay Then
             If button = 1 Then
@@ -1020,7 +997,7 @@ Partial Friend Class mainview
 
     'turns an XmlNode to a shape
     Private Function buildShp(ByRef hotspotnode As XmlNode) As shape
-        Dim X, I As Integer
+        Dim I As Integer
         Dim tempX, tempY As Integer
         Dim tempval As Integer
         Dim tempshp As shape = New shape
@@ -1180,14 +1157,10 @@ Partial Friend Class mainview
 
 #Region "Old Load and save files"
     Private Sub savefileold(ByRef fname As String)
-        Dim buff As String
         Dim file As String
         Dim I, X, nx As Integer
         Dim slash As Short
         Dim lshp As shape
-        Dim tempp As Point
-        Dim val() As Integer
-        Dim tempval() As String
 
         ' Uses file number 1, as loadfileold does, so the two must never run at the same time.
         FileOpen(1, fname, OpenMode.Output)
@@ -1432,7 +1405,6 @@ myerror:
 #End Region
 #Region "Other 2"
     Private Sub cleanview()
-        Dim clb As Bitmap
         viewname = "View"
         viewfilename = ""
         imgfile = ""
@@ -1520,7 +1492,6 @@ myerror:
         Dim lshp As shape
         Dim tempform As hotprop
         Dim lastshp, cursh As shape
-        Dim p As Drawing.Point
         Dim I As Integer
 
         ' Dispatches on the Tag strings that paintbutton also checks.
@@ -1571,7 +1542,6 @@ myerror:
             Case "tbbShapeClone"
                 If selectedshape <> 0 Then
                     lastshp = New shape
-                    cursh = New shape
                     lastshp.makeshape()
                     cursh = CType(holder.Item(selectedshape), shape)
                     'carry over the variables to the new shape

@@ -385,11 +385,8 @@ Friend Class shape
     ''' </summary>
     Public Sub moveShapeBy(ByVal dx As Int32, ByVal dy As Int32, ByVal minx As Int32, ByVal miny As Int32, ByVal maxx As Int32, ByVal maxy As Int32)
         Dim i As Integer
-        Dim p As Drawing.Point
-        Dim pd As Drawing.Point
         For i = 0 To numPoint() - 1
-            pd = getPoint(i)
-            If pd.X + dx > maxx Then
+            If getPoint(i).X + dx > maxx Then
                 dx = maxx - getPoint(i).X
             End If
             If getPoint(i).X + dx < minx Then
@@ -404,8 +401,7 @@ Friend Class shape
         Next
 
         For i = 0 To numPoint() - 1
-            p = New Drawing.Point(points(i).X + dx, points(i).Y + dy)
-            points(i) = p
+            points(i) = New Drawing.Point(points(i).X + dx, points(i).Y + dy)
         Next
         ' A translation leaves simplicity unchanged, so only the centre is shifted rather than
         ' calling calcInfo.
