@@ -334,7 +334,7 @@ Partial Friend Class mainview
         CType(sender, MenuItem).Checked = True
         ' The radius is parsed from the item caption, so captions must stay numeric. The value is
         ' the hit distance in the mouse handlers and the circle diameter in redraw.
-        selectRadius = CInt((CType(sender, MenuItem).Text))
+        selectRadius = CInt(CType(sender, MenuItem).Text)
     End Sub
 #End Region
 
@@ -426,7 +426,7 @@ Partial Friend Class mainview
         ' and right together give 3, which matches neither branch.
         button = CType(e.Button \ (2 ^ 20), Short)
         tempcur = Nothing
-        StatusBar1.Panels(3).Text = "(" + Trim(Str(Int(e.X))) + ", " + Trim(Str(Int(e.Y))) + ")"
+        StatusBar1.Panels(3).Text = "(" + Trim(Str(e.X)) + ", " + Trim(Str(e.Y)) + ")"
         ' The mode blocks are separate Ifs, not ElseIf. A block that changes action lets a later
         ' block handle the same click under the new mode.
         If action = actionEnum.ActionMoveOverlay Then
@@ -456,7 +456,7 @@ Partial Friend Class mainview
                 'check if point in range of point
                 selectedvertex = -1
                 For ptr = 0 To lshp.numPoint - 1
-                    If euclidDist(CInt(e.X), CInt(e.Y), lshp.getPoint(ptr).X, lshp.getPoint(ptr).Y) < selectRadius Then
+                    If euclidDist(e.X, e.Y, lshp.getPoint(ptr).X, lshp.getPoint(ptr).Y) < selectRadius Then
                         selectedvertex = ptr
                         redraw(Nothing)
                         Exit For
@@ -476,11 +476,11 @@ Partial Friend Class mainview
                 lshp = CType(holder.Item(selectedshape), shape)
                 selectedvertex = -1
                 For ptr = 0 To lshp.numPoint - 1
-                    If euclidDist(CInt(e.X), CInt(e.Y), lshp.getPoint(ptr).X, lshp.getPoint(ptr).Y) < selectRadius Then
+                    If euclidDist(e.X, e.Y, lshp.getPoint(ptr).X, lshp.getPoint(ptr).Y) < selectRadius Then
                         ' The click is within selectRadius of vertex ptr, so the new vertex starts
                         ' on top of it. The Move Point block below then runs on this same click
                         ' and re-picks selectedvertex as the first vertex within range.
-                        lshp.addPointAt(CShort(Int(e.X)), CShort(Int(e.Y)), ptr)
+                        lshp.addPointAt(CShort(e.X), CShort(e.Y), ptr)
                         action = actionEnum.ActionMovePoint
                         paintbutton()
                         selectedvertex = CShort(ptr + 1)
@@ -503,7 +503,7 @@ Partial Friend Class mainview
                 lshp = CType(holder.Item(selectedshape), shape)
                 selectedvertex = -1
                 For ptr = 0 To lshp.numPoint - 1
-                    If euclidDist(CInt(e.X), CInt(e.Y), lshp.getPoint(ptr).X, lshp.getPoint(ptr).Y) < selectRadius Then
+                    If euclidDist(e.X, e.Y, lshp.getPoint(ptr).X, lshp.getPoint(ptr).Y) < selectRadius Then
                         ' A vertex is only removed while more than 3 remain, so a polygon never
                         ' drops below a triangle this way.
                         If lshp.numPoint > 3 Then
@@ -528,7 +528,7 @@ Partial Friend Class mainview
                 lshp = CType(holder.Item(selectedshape), shape)
                 selectedvertex = -1
                 For ptr = 0 To lshp.numPoint - 1
-                    If euclidDist(CInt(e.X), CInt(e.Y), lshp.getPoint(ptr).X, lshp.getPoint(ptr).Y) < selectRadius Then
+                    If euclidDist(e.X, e.Y, lshp.getPoint(ptr).X, lshp.getPoint(ptr).Y) < selectRadius Then
                         selectedvertex = ptr
                         Exit For
                     End If
@@ -557,7 +557,7 @@ Partial Friend Class mainview
                 End If
                 For ptr = selectedshape To holder.Count
                     tempcur = CType(holder.Item(ptr), shape)
-                    If tempcur.insidepoly(CShort(Int(e.X)), CShort(Int(e.Y))) Then
+                    If tempcur.insidepoly(CShort(e.X), CShort(e.Y)) Then
                         tempx = CShort(ptr)
                         Exit For
                     End If
@@ -566,14 +566,14 @@ Partial Friend Class mainview
                 If (tempx = 0) And (holder.Count > 0) Then
                     For ptr = 1 To selectedshape
                         tempcur = CType(holder.Item(ptr), shape)
-                        If tempcur.insidepoly(CShort(Int(e.X)), CShort(Int(e.Y))) Then
+                        If tempcur.insidepoly(CShort(e.X), CShort(e.Y)) Then
                             tempx = CShort(ptr)
                             Exit For
                         End If
                     Next
                 End If
                 ' If no shape contains the point, the selection is cleared.
-                selectedshape = CShort(tempx)
+                selectedshape = tempx
                 If tempx = 0 Then
                     updatenumvertex(Nothing)
                 Else
@@ -589,7 +589,7 @@ Partial Friend Class mainview
                 If Not startdraw Then
                     lastshp = New shape
                     lastshp.makeshape()
-                    lastshp.addPoint(CShort(Int(e.X)), CShort(Int(e.Y)))
+                    lastshp.addPoint(CShort(e.X), CShort(e.Y))
                     startdraw = True
                     constrict()
                     selectedshape = 0
@@ -602,7 +602,7 @@ Partial Friend Class mainview
                     X1 = CType(lastshp.getPoint(0).X, Short)
                     Y1 = CType(lastshp.getPoint(0).Y, Short)
                     'Within 20 pixels of the starting vertex
-                    If euclidDist(CInt(e.X), CInt(e.Y), X1, Y1) < 20 Then
+                    If euclidDist(e.X, e.Y, X1, Y1) < 20 Then
                         If MessageBox.Show("Close Polygon?", "Draw Shape", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
                             ' Answering Yes with a single vertex does nothing, and drawing
                             ' continues.
@@ -649,10 +649,10 @@ Partial Friend Class mainview
                             End If
                         Else
                             ' Declining to close adds the click as an ordinary vertex.
-                            lastshp.addPoint(CShort(Int(e.X)), CShort(Int(e.Y)))
+                            lastshp.addPoint(CShort(e.X), CShort(e.Y))
                         End If
                     Else
-                        lastshp.addPoint(CShort(Int(e.X)), CShort(Int(e.Y)))
+                        lastshp.addPoint(CShort(e.X), CShort(e.Y))
                     End If
                 End If
                 If lastshp IsNot Nothing Then
@@ -831,7 +831,7 @@ Partial Friend Class mainview
         ' During a move e.Button holds the buttons still pressed, so 1 means dragging with the
         ' left button.
         button = CType(e.Button \ (2 ^ 20), Short)
-        StatusBar1.Panels(3).Text = "(" + Trim(Str(Int(e.X))) + ", " + Trim(Str(Int(e.Y))) + ")"
+        StatusBar1.Panels(3).Text = "(" + Trim(Str(e.X)) + ", " + Trim(Str(e.Y)) + ")"
         If action = actionEnum.ActionMoveOverlay Then
             If button = 1 Then
                 ' Adds back the offset taken at MouseDown, so the overlay keeps the point where it
@@ -857,8 +857,8 @@ Partial Friend Class mainview
                     ' This is the distance from the grabbed vertex to the mouse. A vertex at
                     ' (100,100) with the mouse at (105,98) moves the shape by (5,-2), within the
                     ' 640x480 screen bounds.
-                    distx = CShort(Int(e.X) - lshp.getPoint(selectedvertex).X)
-                    disty = CShort(Int(e.Y) - lshp.getPoint(selectedvertex).Y)
+                    distx = CShort(e.X - lshp.getPoint(selectedvertex).X)
+                    disty = CShort(e.Y - lshp.getPoint(selectedvertex).Y)
 
                     lshp.moveShapeBy(distx, disty, 0, 0, 639, 479)
                     ' Puts the pointer back on the grabbed vertex when moveShapeBy held the shape
@@ -882,7 +882,7 @@ Partial Friend Class mainview
             If button = 1 Then
                 lshp = CType(holder.Item(selectedshape), shape)
                 If Not (selectedvertex = -1) Then
-                    lshp.setPoint(New Point(CType(Int(e.X), Short), CType(Int(e.Y), Short)), selectedvertex)
+                    lshp.setPoint(New Point(e.X, e.Y), selectedvertex)
                 End If
                 redraw(Nothing)
             End If
