@@ -97,7 +97,7 @@ Partial Friend Class hotprop
 
         For a = 1 To Len(s)
             ' Each carriage return becomes two spaces; line feeds are kept.
-            If Asc(Mid(s, a, 1)) = 13 Then
+            If Mid(s, a, 1) = vbCr Then
                 CondText = CondText + "  "
             Else
                 CondText = CondText + Mid(s, a, 1)

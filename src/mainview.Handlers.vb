@@ -424,7 +424,7 @@ Partial Friend Class mainview
 
         ' MouseButtons.Left is &H100000 (2^20), so Left gives 1 and Right (&H200000) gives 2. Left
         ' and right together give 3, which matches neither branch.
-        button = CType(e.Button \ (2 ^ 20), Short)
+        button = CType(e.Button \ MouseButtons.Left, Short)
         tempcur = Nothing
         StatusBar1.Panels(3).Text = "(" + Trim(Str(e.X)) + ", " + Trim(Str(e.Y)) + ")"
         ' The mode blocks are separate Ifs, not ElseIf. A block that changes action lets a later
@@ -830,7 +830,7 @@ Partial Friend Class mainview
 
         ' During a move e.Button holds the buttons still pressed, so 1 means dragging with the
         ' left button.
-        button = CType(e.Button \ (2 ^ 20), Short)
+        button = CType(e.Button \ MouseButtons.Left, Short)
         StatusBar1.Panels(3).Text = "(" + Trim(Str(e.X)) + ", " + Trim(Str(e.Y)) + ")"
         If action = actionEnum.ActionMoveOverlay Then
             If button = 1 Then
@@ -1216,7 +1216,7 @@ Partial Friend Class mainview
         'Check it is a View file
         buf3 = UCase(Strings.Left(Trim(buf), 4))
         If buf3 <> "VIEW" Then
-            MsgBox("Error in file" + Chr(13) + Chr(10) + "Expecting VIEW header", MsgBoxStyle.OkOnly, "Open View")
+            MsgBox("Error in file" + vbCrLf + "Expecting VIEW header", MsgBoxStyle.OkOnly, "Open View")
             cleanview()
             FileClose(1)
             Exit Sub
@@ -1230,7 +1230,7 @@ Partial Friend Class mainview
         Loop
         'Now image name
         If Mid(Trim(buf), 1, 9) <> "BASEIMAGE" Then
-            MsgBox("Error in file" + Chr(13) + Chr(10) + "Expecting BASEIMAGE", MsgBoxStyle.OkOnly, "Open View")
+            MsgBox("Error in file" + vbCrLf + "Expecting BASEIMAGE", MsgBoxStyle.OkOnly, "Open View")
             cleanview()
             FileClose(1)
             Exit Sub
@@ -1255,7 +1255,7 @@ Partial Friend Class mainview
             buf = UCase(Trim(LineInput(1)))
         Loop
         If buf <> "ONLOADSTART" Then
-            MsgBox("Error in file" + Chr(13) + Chr(10) + "Expecting ONLOADSTART", MsgBoxStyle.OkOnly, "Open View")
+            MsgBox("Error in file" + vbCrLf + "Expecting ONLOADSTART", MsgBoxStyle.OkOnly, "Open View")
             cleanview()
             FileClose(1)
             Exit Sub
@@ -1264,9 +1264,9 @@ Partial Friend Class mainview
             buf = LineInput(1)
             If Trim(UCase(buf)) = "ONLOADEND" Then Exit Do
             ' Every script line gets a CRLF appended, so the script ends with one.
-            onloadscript = onloadscript + buf + Chr(13) + Chr(10)
+            onloadscript = onloadscript + buf + vbCrLf
             If EOF(1) Then
-                MsgBox("Error in file" + Chr(13) + Chr(10) + "Expecting ONLOADEND", MsgBoxStyle.OkOnly, "Open View")
+                MsgBox("Error in file" + vbCrLf + "Expecting ONLOADEND", MsgBoxStyle.OkOnly, "Open View")
                 FileClose(1)
                 cleanview()
                 Exit Sub
@@ -1284,7 +1284,7 @@ Partial Friend Class mainview
             Dim inpolyline As Boolean
             sel = New shape
             If Trim(UCase(Mid(Trim(buf), 1, 12))) <> "HOTSPOTSTART" Then
-                MsgBox("Error in file" + Chr(13) + Chr(10) + "Expecting HOTSPOTSTART", MsgBoxStyle.OkOnly, "Open View")
+                MsgBox("Error in file" + vbCrLf + "Expecting HOTSPOTSTART", MsgBoxStyle.OkOnly, "Open View")
                 FileClose(1)
                 cleanview()
                 Exit Sub
@@ -1302,7 +1302,7 @@ Partial Friend Class mainview
                 Loop
                 buf2 = buf
                 If UCase(Strings.Left(Trim(buf2), 6)) <> "CURSOR" Then
-                    MsgBox("Error in file" + Chr(13) + Chr(10) + "Expecting CURSOR", MsgBoxStyle.OkOnly, "Open View")
+                    MsgBox("Error in file" + vbCrLf + "Expecting CURSOR", MsgBoxStyle.OkOnly, "Open View")
                     cleanview()
                     FileClose(1)
                     Exit Sub
@@ -1315,7 +1315,7 @@ Partial Friend Class mainview
                 Loop
                 buf2 = buf
                 If Trim(UCase(Strings.Left(buf2, 5))) <> "COORD" Then
-                    MsgBox("Error in file" + Chr(13) + Chr(10) + "Expecting COORD", MsgBoxStyle.OkOnly, "Open View")
+                    MsgBox("Error in file" + vbCrLf + "Expecting COORD", MsgBoxStyle.OkOnly, "Open View")
                     cleanview()
                     FileClose(1)
                     Exit Sub
@@ -1349,7 +1349,7 @@ Partial Friend Class mainview
                     buf = LineInput(1)
                 Loop
                 If UCase(Strings.Left(Trim(buf), 11)) <> "ONCONDITION" Then
-                    MsgBox("Error in file" + Chr(13) + Chr(10) + "Expecting ONCONDITION", MsgBoxStyle.OkOnly, "Open View")
+                    MsgBox("Error in file" + vbCrLf + "Expecting ONCONDITION", MsgBoxStyle.OkOnly, "Open View")
                     cleanview()
                     FileClose(1)
                     Exit Sub
@@ -1364,7 +1364,7 @@ Partial Friend Class mainview
                     buf = LineInput(1)
                 Loop
                 If Trim(UCase(buf)) <> "ONCLICKSTART" Then
-                    MsgBox("Error in file" + Chr(13) + Chr(10) + "Expecting ONCLICKSTART", MsgBoxStyle.OkOnly, "Open View")
+                    MsgBox("Error in file" + vbCrLf + "Expecting ONCLICKSTART", MsgBoxStyle.OkOnly, "Open View")
                     cleanview()
                     FileClose(1)
                     Exit Sub
@@ -1372,9 +1372,9 @@ Partial Friend Class mainview
                 Do
                     buf = LineInput(1)
                     If Trim(UCase(buf)) = "ONCLICKEND" Then Exit Do
-                    sel.setScript(sel.getScript + buf + Chr(13) + Chr(10))
+                    sel.setScript(sel.getScript + buf + vbCrLf)
                     If EOF(1) Then
-                        MsgBox("Error in file" + Chr(13) + Chr(10) + "Expecting ONCLICKEND", MsgBoxStyle.OkOnly, "Open View")
+                        MsgBox("Error in file" + vbCrLf + "Expecting ONCLICKEND", MsgBoxStyle.OkOnly, "Open View")
                         FileClose(1)
                         cleanview()
                         Exit Sub
@@ -1398,7 +1398,7 @@ Partial Friend Class mainview
         Me.Text = "ViewEdit - " + fileFromPath(viewfilename)
         Exit Sub
 myerror:
-        MsgBox("Error Loading file" + Chr(13) + Chr(10) + CStr(Err.Number) + " : " + Err.Description, MsgBoxStyle.OkOnly, "Open View")
+        MsgBox("Error Loading file" + vbCrLf + CStr(Err.Number) + " : " + Err.Description, MsgBoxStyle.OkOnly, "Open View")
         cleanview()
         FileClose(1)
     End Sub
