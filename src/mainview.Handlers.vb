@@ -3,10 +3,6 @@ Imports System.Xml
 Imports System.Text
 Imports System.Reflection
 
-'    Function to indicate action to perform
-'    ================================================
-
-
 Partial Friend Class mainview
 
 #Region "Button Functions"
@@ -914,7 +910,7 @@ Partial Friend Class mainview
 
 #End Region
 
-#Region "More Build File"
+#Region "Load and Save Views"
 
     Private Sub savefile(ByRef fname As String)
         Dim xmlwriter As XmlTextWriter = Nothing
@@ -1403,7 +1399,7 @@ myerror:
         FileClose(1)
     End Sub
 #End Region
-#Region "Other 2"
+#Region "View Reset, Toolbar and Screen"
     Private Sub cleanview()
         viewname = "View"
         viewfilename = ""
