@@ -415,7 +415,7 @@ Partial Friend Class mainview
         Dim button As Short
         Dim lshp As shape
         Dim ptr As Integer
-        Dim tempx, X1, X2, Y1, Y2 As Short
+        Dim foundshape, X1, X2, Y1, Y2 As Short
         Dim tempcur As shape
 
         ' MouseButtons.Left is &H100000 (2^20), so Left gives 1 and Right (&H200000) gives 2. Left
@@ -541,7 +541,7 @@ Partial Friend Class mainview
         End If
         If action = actionEnum.ActionSelectShape Then
             If button = 1 Then
-                tempx = 0
+                foundshape = 0
                 ' Clicking repeatedly on overlapping shapes cycles through them. The search starts
                 ' just after the current selection and wraps round. With 5 shapes and shape 3
                 ' selected, it tests 4 and 5, then 1 to 4.
@@ -554,23 +554,23 @@ Partial Friend Class mainview
                 For ptr = selectedshape To holder.Count
                     tempcur = CType(holder.Item(ptr), shape)
                     If tempcur.insidepoly(CShort(e.X), CShort(e.Y)) Then
-                        tempx = CShort(ptr)
+                        foundshape = CShort(ptr)
                         Exit For
                     End If
                 Next
                 'just in case we happen to click on a border of a polygon
-                If (tempx = 0) And (holder.Count > 0) Then
+                If (foundshape = 0) And (holder.Count > 0) Then
                     For ptr = 1 To selectedshape
                         tempcur = CType(holder.Item(ptr), shape)
                         If tempcur.insidepoly(CShort(e.X), CShort(e.Y)) Then
-                            tempx = CShort(ptr)
+                            foundshape = CShort(ptr)
                             Exit For
                         End If
                     Next
                 End If
                 ' If no shape contains the point, the selection is cleared.
-                selectedshape = tempx
-                If tempx = 0 Then
+                selectedshape = foundshape
+                If foundshape = 0 Then
                     updatenumvertex(Nothing)
                 Else
                     updatenumvertex(CType(holder.Item(selectedshape), shape))
